@@ -84,13 +84,13 @@ Public Class frmMain
                 End If
                 lbdB.Text = ds.Tables(0).Rows(0).Item("e2snrdb").ToString.Replace(vbLf, "")
                 ' pbDB's Maximum is 15. A value outside 0 to 15 throws, which lands in the Catch
-                ' below and ends the session. CDec uses the current culture, so the dot in the
-                ' reading is replaced with a comma first.
-                pbDB.Value = CInt(CDec(lbdB.Text.Replace("dB", "").Replace(" ", "").Replace(".", ",")))
+                ' below and ends the session. Val always reads "." as the decimal point, so the
+                ' readings parse the same under any culture.
+                pbDB.Value = CInt(Val(lbdB.Text.Replace("dB", "").Replace(" ", "")))
                 lbSNR.Text = "SNR  " & ds.Tables(0).Rows(0).Item("e2snr").ToString.Replace(vbLf, "")
-                pbSNR.Value = CInt(CDec(ds.Tables(0).Rows(0).Item("e2snr").ToString.Replace(vbLf, "").Replace("%", "").Replace(" ", "").Replace(".", ",")))
+                pbSNR.Value = CInt(Val(ds.Tables(0).Rows(0).Item("e2snr").ToString.Replace(vbLf, "").Replace("%", "").Replace(" ", "")))
                 lbAGC.Text = "AGC  " & ds.Tables(0).Rows(0).Item("e2acg").ToString.Replace(vbLf, "")
-                pbAGC.Value = CInt(CDec(ds.Tables(0).Rows(0).Item("e2acg").ToString.Replace(vbLf, "").Replace("%", "").Replace(" ", "").Replace(".", ",")))
+                pbAGC.Value = CInt(Val(ds.Tables(0).Rows(0).Item("e2acg").ToString.Replace(vbLf, "").Replace("%", "").Replace(" ", "")))
                 lbBER.Text = "BER  " & ds.Tables(0).Rows(0).Item("e2ber").ToString.Replace(vbLf, "")
                 ' BER is parsed without stripping "%", so the field must be digits and spaces
                 ' only.
