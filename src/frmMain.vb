@@ -474,6 +474,7 @@ Public Class frmMain
             Call SetLabel(2, "Connected to " & txtAddress.Text)
         Else
             Call ResetControls()
+            Odustani = True
             Exit Sub
         End If
         ' This is reached only after a successful load. Later loads then keep the user's selection
