@@ -527,12 +527,15 @@ Public Class frmMain
             End Try
 
             ' List item i in lbSateliti matches ds.Tables(i). lbSateliti_SelectedIndexChanged
-            ' relies on that order.
+            ' relies on that order. The list is filled once and then kept, with the user's choice,
+            ' while each load builds ds anew.
             Dim aBouquets As String() = sBouquets.Split(",")
             Dim aBouquetRefs As String() = sBouquetRefs.Split(",")
-            For i = 0 To aBouquets.Length - 1
-                lbSateliti.Items.Add(aBouquets(i))
-            Next
+            If lbSateliti.Items.Count = 0 Then
+                For i = 0 To aBouquets.Length - 1
+                    lbSateliti.Items.Add(aBouquets(i))
+                Next
+            End If
 
             Dim sKanali As String
             Dim sKanaliRef As String
