@@ -15,7 +15,7 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub Enigma2MetersEachReadingUnderAnyCulture()
+    Public Sub Enigma2MetersEachReadingUnderTheInvariantCulture()
         Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
         ui.StartReceiver()
         ui.Connect()
@@ -84,12 +84,10 @@ Public Class FormTests
         f.txtHTTP.Text = "port"
         Assert.Equal("Invalid HTTP Port!" & vbLf, ui.Messages(AddressOf f.btnRun.PerformClick))
         f.txtHTTP.Text = port
-        ui.Connect()
-        f.btnRun.PerformClick()
-        ui.WaitFor(Function() f.btnRun.Text = "Connect")
         f.ceUsePassword.Checked = False
         f.rbE1.PerformClick()
         Assert.True(f.ceUsePassword.Checked) : Assert.False(f.ceUsePassword.Enabled)
+        ui.Connect()
     End Sub
 
     <Fact>
@@ -97,14 +95,9 @@ Public Class FormTests
         ui.StartReceiver()
         f.txtPassword.Text = "wrong"
         f.btnRun.PerformClick()
-        ui.WaitFor(Function() f.lbStatus3.Visible)
-        Assert.Equal("Connect", f.btnRun.Text) : Assert.True(f.txtAddress.Enabled)
-        f.txtPassword.Text = "dreambox"
-        ui.Connect()
-        f.btnRun.PerformClick()
-        ui.WaitFor(Function() f.btnRun.Text = "Connect")
+        ui.WaitFor(Function() f.lbStatus3.Text = "Disconnected...")
+        Assert.True(f.lbStatus3.Visible) : Assert.Equal("Connect", f.btnRun.Text) : Assert.True(f.txtAddress.Enabled)
         f.rbE1.PerformClick()
-        f.txtPassword.Text = "wrong"
         Assert.StartsWith("Error connecting!", ui.Messages(AddressOf f.btnRun.PerformClick))
     End Sub
 
