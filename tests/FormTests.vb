@@ -76,11 +76,10 @@ Public Class FormTests
 
     <Fact>
     Public Sub SettingsAreCheckedBeforeConnecting()
-        ui.StartReceiver()
+        Dim port As Integer = ui.StartReceiver()
         f.txtAddress.Text = ""
         Assert.Equal("Invalid Address!" & vbLf, ui.Messages(AddressOf f.btnRun.PerformClick))
         f.txtAddress.Text = "127.0.0.1"
-        Dim port As String = f.txtHTTP.Text
         f.txtHTTP.Text = "port"
         Assert.Equal("Invalid HTTP Port!" & vbLf, ui.Messages(AddressOf f.btnRun.PerformClick))
         f.txtHTTP.Text = port

@@ -19,8 +19,8 @@ Public Class Ui
         probe.Start()
         Dim port As Integer = CType(probe.LocalEndpoint, Net.IPEndPoint).Port
         probe.Stop()
-        Dim file As String = IO.Path.GetTempFileName()
-        IO.File.WriteAllText(file, If(data, IO.File.ReadAllText("receiver.txt")))
+        Dim file As String = "receiver.txt"
+        If data IsNot Nothing Then file = IO.Path.GetTempFileName() : IO.File.WriteAllText(file, data)
         Dim standIn As Process = Process.Start(New ProcessStartInfo("mono", "Receiver.exe " & port & " " & file) With {.UseShellExecute = False, .RedirectStandardOutput = True})
         receivers.Add(standIn)
         standIn.StandardOutput.ReadLine()

@@ -13,12 +13,13 @@ Module Receiver
     Sub Main(ByVal args As String())
         For Each line In System.IO.File.ReadAllLines(args(1))
             If line.StartsWith("#") Or line.IndexOf("=") < 1 Then Continue For
-            Dim value As String = line.Substring(line.IndexOf("=") + 1)
-            Select Case line.Substring(0, line.IndexOf("="))
+            Dim name As String = line.Substring(0, line.IndexOf("="))
+            Dim value As String = line.Substring(name.Length + 1)
+            Select Case name
                 Case "reading" : readings.Add(value.Split("|"c))
                 Case "satellite" : satellites.Add(value.Split("|"c)) : transponders.Add(New List(Of String()))
                 Case "transponder" : transponders(transponders.Count - 1).Add(value.Split("|"c))
-                Case Else : settings(line.Substring(0, line.IndexOf("="))) = value
+                Case Else : settings(name) = value
             End Select
         Next
         Dim listener As New System.Net.HttpListener
