@@ -541,10 +541,10 @@ Public Class frmMain
             Dim sKanaliRef As String
             sKanali = s.Substring(s.IndexOf("channels[0] = new Array("), s.IndexOf("channelRefs[0] = new Array(") - s.IndexOf("channels[0] = new Array("))
             sKanaliRef = s.Substring(s.IndexOf("channelRefs[0] = new Array("), s.IndexOf("loadBouquets") - s.IndexOf("channelRefs[0] = new Array("))
-            ' The text starts with "c", so element 0 is empty. Element n+1 holds channels[n],
-            ' which is why table i is built from element i+1.
-            Dim aKanali As String() = sKanali.Split("c")
-            Dim aKanaliRef As String() = sKanaliRef.Split("c")
+            ' Each text is split at its array name and starts with it, so element 0 is empty.
+            ' Element n+1 holds channels[n], which is why table i is built from element i+1.
+            Dim aKanali As String() = sKanali.Split(New String() {"channels["}, StringSplitOptions.None)
+            Dim aKanaliRef As String() = sKanaliRef.Split(New String() {"channelRefs["}, StringSplitOptions.None)
 
             For i = 0 To aKanali.Length - 2
                 aKanali(i + 1) = aKanali(i + 1).Substring(aKanali(i + 1).IndexOf("Array(") + 6)

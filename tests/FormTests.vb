@@ -68,6 +68,7 @@ Public Class FormTests
         f.lbSateliti.SelectedIndex = 0
         Assert.Equal(3, f.lbKanali.Items.Count)
         f.lbKanali.SelectedIndex = 1
+        Assert.Equal("1:0:1:6dca:44d:1:c00000:0:0:0:", f.lbKanali.SelectedValue)
         f.btnRunSelected.PerformClick()
         ui.WaitFor(Function() f.lbBER.Text = "BER  1200")
         Assert.Equal("SNR 54 %", f.lbSNR.Text) : Assert.Equal(61, f.pbAGC.Value)

@@ -57,8 +57,9 @@ Public Class Ui
         Return texts
     End Function
 
+    ''' <summary>Clicks Connect, which must show no message box, and waits until connected.</summary>
     Public Sub Connect()
-        Form.btnRun.PerformClick()
+        Assert.Equal("", Messages(AddressOf Form.btnRun.PerformClick))
         WaitFor(Function() Form.btnRun.Text = "Disconnect")
     End Sub
 
