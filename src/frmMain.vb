@@ -608,7 +608,7 @@ Public Class frmMain
         rbE2.Enabled = True
         txtAddress.Enabled = True
         txtHTTP.Enabled = True
-        ceUsePassword.Enabled = True
+        ceUsePassword.Enabled = Enigma2
         If UsePassword Then
             txtUsername.Enabled = True : txtPassword.Enabled = True
         Else
