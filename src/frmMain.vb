@@ -239,8 +239,7 @@ Public Class frmMain
             Dim response As System.Net.HttpWebResponse = DirectCast(request.GetResponse, System.Net.HttpWebResponse)
             Dim stream As System.IO.Stream = response.GetResponseStream()
             Dim streamReader As New System.IO.StreamReader(stream)
-            Dim content As String = streamReader.ReadToEnd()
-            Dim s As String = content
+            Dim s As String = streamReader.ReadToEnd()
             streamReader.Close()
             stream.Close()
             response.Close()
@@ -403,8 +402,7 @@ Public Class frmMain
             Dim response As System.Net.HttpWebResponse = DirectCast(request.GetResponse, System.Net.HttpWebResponse)
             Dim stream As System.IO.Stream = response.GetResponseStream()
             Dim streamReader As New System.IO.StreamReader(stream)
-            Dim content As String = streamReader.ReadToEnd()
-            Dim s As String = content
+            Dim s As String = streamReader.ReadToEnd()
             streamReader.Close() : stream.Close() : response.Close()
 
             '<input name="lock" 'checked' disabled="DISABLED" type="CHECKBOX" &nbsp;LOCK<br />
@@ -459,8 +457,7 @@ Public Class frmMain
             Dim response As System.Net.HttpWebResponse = DirectCast(request.GetResponse, System.Net.HttpWebResponse)
             Dim stream As System.IO.Stream = response.GetResponseStream()
             Dim streamReader As New System.IO.StreamReader(stream)
-            Dim content As String = streamReader.ReadToEnd()
-            Dim s As String = content
+            streamReader.ReadToEnd()
             streamReader.Close() : stream.Close() : response.Close()
         Catch ex As Exception
             MsgBox("Error connecting!" & vbNewLine & "Check your settings!", MsgBoxStyle.Critical, "Error")
@@ -493,8 +490,7 @@ Public Class frmMain
             Dim response As System.Net.HttpWebResponse = DirectCast(request.GetResponse, System.Net.HttpWebResponse)
             Dim stream As System.IO.Stream = response.GetResponseStream()
             Dim streamReader As New System.IO.StreamReader(stream)
-            Dim content As String = streamReader.ReadToEnd()
-            s = content
+            s = streamReader.ReadToEnd()
             streamReader.Close() : stream.Close() : response.Close()
 
             'Dohvati trenutne postavke
