@@ -134,7 +134,7 @@ Public Class frmMain
                     ' at its maximum.
                     pbBER.Value = ber
                 Catch ex As Exception
-                    pbBER.Value = 200000
+                    pbBER.Value = pbBER.Maximum
                 End Try
                 ' The new lock state is compared before the checkbox is updated, so the beep
                 ' sounds only when lock changes.
