@@ -1,5 +1,5 @@
 ''' <summary>
-''' Each job of the form, tried through frmMain against the receiver stand-in.
+''' Each thing the form does, tried through frmMain against the receiver stand-in.
 ''' </summary>
 Public Class FormTests
     Implements IDisposable
